@@ -140,6 +140,12 @@ Friend Class frmMain
 
 	End Sub
 	
+	' Hands WM_DEVICECHANGE to OnDeviceChange; every message then goes on to the base class.
+	Protected Overrides Sub WndProc(ByRef m As Message)
+		If m.Msg = WM_DEVICECHANGE Then OnDeviceChange(m)
+		MyBase.WndProc(m)
+	End Sub
+	
     ''' <summary>
     ''' Finds the first HID with the matching vendor and product ID. It then registers for device
     ''' notifications, reads the capabilities, and opens an overlapped read handle and a plain write
