@@ -25,25 +25,6 @@ typedef struct {
 #define ERROR_NO_MORE_ITEMS 259
 #define ERROR_DEVICE_NOT_CONNECTED 1167
 
-/* Puts the path of the index'th attached device into path; 0 when there are fewer devices. */
-static inline int device_path(long index, char *path, size_t size)
-{
-    const char *folder = getenv("HID_DEVICE_DIR");
-    DIR *dir = folder ? opendir(folder) : NULL;
-    struct dirent *entry;
-    int found = 0;
-
-    if (dir == NULL)
-        return 0;
-    while (!found && (entry = readdir(dir)) != NULL)
-        if (entry->d_name[0] != '.' && index-- == 0) {
-            snprintf(path, size, "%s/%s", folder, entry->d_name);
-            found = 1;
-        }
-    closedir(dir);
-    return found;
-}
-
 /* The handle of a device path: a hash of its file name, never 0 or -1. */
 static inline int device_handle(const char *path)
 {
@@ -55,12 +36,36 @@ static inline int device_handle(const char *path)
     return (int)((hash & 0x3FFFFFFF) | 0x40000000);
 }
 
-/* Puts the path of the attached device that the handle names into path; 0 when it is unplugged. */
+/* Puts the path of an attached device into path: the index'th one or, for an index of -1, the one
+ * that the handle names. 0 when there is none. */
+static inline int find_device(long index, int handle, char *path, size_t size)
+{
+    const char *folder = getenv("HID_DEVICE_DIR");
+    DIR *dir = folder ? opendir(folder) : NULL;
+    struct dirent *entry;
+    int found = 0;
+
+    if (dir == NULL)
+        return 0;
+    while (!found && (entry = readdir(dir)) != NULL)
+        if (entry->d_name[0] != '.' && (index < 0 ? device_handle(entry->d_name) == handle : index-- == 0)) {
+            snprintf(path, size, "%s/%s", folder, entry->d_name);
+            found = 1;
+        }
+    closedir(dir);
+    return found;
+}
+
+static inline int device_path(long index, char *path, size_t size)
+{
+    return index >= 0 && find_device(index, 0, path, size);
+}
+
+/* The path of the device that the handle names; 0 (ERROR_DEVICE_NOT_CONNECTED) when unplugged. */
 static inline int handle_path(int handle, char *path, size_t size)
 {
-    for (long index = 0; device_path(index, path, size); index++)
-        if (device_handle(path) == handle)
-            return 1;
+    if (find_device(-1, handle, path, size))
+        return 1;
     errno = ERROR_DEVICE_NOT_CONNECTED;
     return 0;
 }

@@ -33,7 +33,7 @@ BOOL SetupDiEnumDeviceInterfaces(void *deviceInfoSet, void *deviceInfoData, cons
 {
     char path[4096];
 
-    if (memberIndex < 0 || !device_path(memberIndex, path, sizeof path)) {
+    if (!device_path(memberIndex, path, sizeof path)) {
         errno = ERROR_NO_MORE_ITEMS;
         return 0;
     }
