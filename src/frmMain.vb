@@ -68,7 +68,7 @@ Friend Class frmMain
 	Private ExclusiveAccess As Boolean
 	''' <summary>
 	''' This handle has no read or write access. It is kept for querying attributes, capabilities
-	''' and buffer counts, and is closed in Shutdown.
+	''' and buffer counts, and is closed by the next search or in Shutdown; 0 once closed.
 	''' </summary>
 	Private HIDHandle As Integer
 	Private HIDUsage As String
@@ -204,6 +204,8 @@ Friend Class frmMain
                 '
                 ' Returns: a handle or INVALID_HANDLE_VALUE
                 '*** 
+                ' The handle of the device matched by the last search is closed before the new search.
+                If (HIDHandle <> 0) And (HIDHandle <> -1) Then FileIOApiDeclarations.CloseHandle(HIDHandle)
                 x = 0
                 Do
                     HIDHandle = FileIOApiDeclarations.CreateFile(Buffer(x), 0, FileIOApiDeclarations.FILE_SHARE_READ Or FileIOApiDeclarations.FILE_SHARE_WRITE, MySecurityAttributes, FileIOApiDeclarations.OPEN_EXISTING, 0, 0)
@@ -253,11 +255,13 @@ Friend Class frmMain
                                 ' one left open is the handle of the matched device.
                                 Status = FileIOApiDeclarations.CloseHandle(HIDHandle)
                                 System.Diagnostics.Debug.WriteLine(MyDebugging.ResultOfAPICall("CloseHandle"))
+                                HIDHandle = 0
                             End If
                         Else
                             System.Diagnostics.Debug.WriteLine("  Error in filling HIDD_ATTRIBUTES structure.")
                             MyDeviceDetected = False
                             Status = FileIOApiDeclarations.CloseHandle(HIDHandle)
+                            HIDHandle = 0
                         End If
                     End If
                     x = x + 1
@@ -271,7 +275,9 @@ Friend Class frmMain
             If (MyDeviceDetected) Then
                 ' ***
                 ' Register to receive notifications if the device is removed or attached.
+                ' The registration of the last search is stopped first.
                 ' ***
+                If DeviceNotificationHandle <> IntPtr.Zero Then MyDeviceManagement.StopReceivingDeviceNotifications(DeviceNotificationHandle)
                 Result = MyDeviceManagement.RegisterForDeviceNotifications(MyDevicePathName, frmMy.Handle, classGuid, DeviceNotificationHandle)
                 System.Diagnostics.Debug.WriteLine("RegisterForDeviceNotifications = " & CStr(Result))
                 ' ***
@@ -318,6 +324,8 @@ Friend Class frmMain
                     ' Get a handle to read Input reports.
                     ' Using FILE_FLAG_OVERLAPPED enables both reading and writing without blocking.
                     ' To successfully open an already open device with FILE_FLAG_OVERLAPPED, set sharing Read/Write.
+                    ' The read and write handles of the last search are closed before they are replaced.
+                    If (ReadHandle <> 0) And (ReadHandle <> -1) Then FileIOApiDeclarations.CloseHandle(ReadHandle)
                     ReadHandle = FileIOApiDeclarations.CreateFile(MyDevicePathName, FileIOApiDeclarations.GENERIC_READ, FileIOApiDeclarations.FILE_SHARE_READ Or FileIOApiDeclarations.FILE_SHARE_WRITE, MySecurityAttributes, FileIOApiDeclarations.OPEN_EXISTING, FileIOApiDeclarations.FILE_FLAG_OVERLAPPED, 0)
                     ' When the read handle can't be opened, WriteHandle is not opened either and
                     ' keeps its earlier value. ExclusiveAccess marks this case.
@@ -325,6 +333,7 @@ Friend Class frmMain
                         ExclusiveAccess = True
                     Else
                         ' Get a handle to write Output reports.
+                        If (WriteHandle <> 0) And (WriteHandle <> -1) Then FileIOApiDeclarations.CloseHandle(WriteHandle)
                         WriteHandle = FileIOApiDeclarations.CreateFile(MyDevicePathName, FileIOApiDeclarations.GENERIC_WRITE, FileIOApiDeclarations.FILE_SHARE_READ Or FileIOApiDeclarations.FILE_SHARE_WRITE, MySecurityAttributes, FileIOApiDeclarations.OPEN_EXISTING, 0, 0)
 
                         ' Prepare to use overlapped I/O.
@@ -565,7 +574,7 @@ Friend Class frmMain
 	Private Sub Shutdown()
 
         Try
-            ' Handle fields start at 0, so a handle that was never assigned is skipped.
+            ' Handle fields start at 0, so a handle that was never assigned or is closed is skipped.
             If (Not (HIDHandle = 0)) Then
                 FileIOApiDeclarations.CloseHandle(HIDHandle)
             End If

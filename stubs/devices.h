@@ -1,15 +1,18 @@
 /* Stand-in for Windows' HID stack and the USB servo controller (not Windows code): the part that
  * the four stand-in libraries in this folder share. The attached HIDs are the files in the folder
  * named by HID_DEVICE_DIR; a file's path is the device path, and its name carries the IDs the way
- * a Windows device path does (vid_0925&pid_1299). A handle is made from the file's name, so that
- * no handle keeps memory or an open file. Errors are Win32 codes, left in errno, where Mono reads
- * the last error of a call. */
+ * a Windows device path does (vid_0925&pid_1299). A handle is an open descriptor of the device's
+ * file, held until CloseHandle: it names the device that it opened, which counts as unplugged once
+ * its file is deleted, even when a new file of that name plugs the device in again. Errors are
+ * Win32 codes, left in errno, where Mono reads the last error of a call. */
 #define _GNU_SOURCE
 #include <dirent.h>
 #include <errno.h>
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
+#include <sys/stat.h>
+#include <unistd.h>
 
 typedef int BOOL;
 
@@ -20,35 +23,25 @@ typedef struct {
 } GUID;
 
 #define ERROR_FILE_NOT_FOUND 2
+#define ERROR_ACCESS_DENIED 5
+#define ERROR_INVALID_HANDLE 6
 #define ERROR_INVALID_PARAMETER 87
 #define ERROR_INSUFFICIENT_BUFFER 122
 #define ERROR_NO_MORE_ITEMS 259
 #define ERROR_DEVICE_NOT_CONNECTED 1167
 
-/* The handle of a device path: a hash of its file name, never 0 or -1. */
-static inline int device_handle(const char *path)
-{
-    const char *name = strrchr(path, '/') ? strrchr(path, '/') + 1 : path;
-    unsigned int hash = 2166136261u;
-
-    while (*name)
-        hash = (hash ^ (unsigned char)*name++) * 16777619u;
-    return (int)((hash & 0x3FFFFFFF) | 0x40000000);
-}
-
-/* Puts the path of an attached device into path: the index'th one or, for an index of -1, the one
- * that the handle names. 0 when there is none. */
-static inline int find_device(long index, int handle, char *path, size_t size)
+/* Puts the path of the index'th attached device into path; 0 when there is none. */
+static inline int device_path(long index, char *path, size_t size)
 {
     const char *folder = getenv("HID_DEVICE_DIR");
-    DIR *dir = folder ? opendir(folder) : NULL;
+    DIR *dir = folder && index >= 0 ? opendir(folder) : NULL;
     struct dirent *entry;
     int found = 0;
 
     if (dir == NULL)
         return 0;
     while (!found && (entry = readdir(dir)) != NULL)
-        if (entry->d_name[0] != '.' && (index < 0 ? device_handle(entry->d_name) == handle : index-- == 0)) {
+        if (entry->d_name[0] != '.' && index-- == 0) {
             snprintf(path, size, "%s/%s", folder, entry->d_name);
             found = 1;
         }
@@ -56,21 +49,25 @@ static inline int find_device(long index, int handle, char *path, size_t size)
     return found;
 }
 
-static inline int device_path(long index, char *path, size_t size)
-{
-    return index >= 0 && find_device(index, 0, path, size);
-}
-
-/* The path of the device that the handle names; 0 (ERROR_DEVICE_NOT_CONNECTED) when unplugged. */
+/* The path of the device that the handle opened; 0 (ERROR_DEVICE_NOT_CONNECTED) when unplugged. */
 static inline int handle_path(int handle, char *path, size_t size)
 {
-    if (find_device(-1, handle, path, size))
-        return 1;
+    char link[32];
+    struct stat opened, present;
+    ssize_t length;
+
+    snprintf(link, sizeof link, "/proc/self/fd/%d", handle);
+    length = readlink(link, path, size - 1);
+    if (length > 0 && fstat(handle, &opened) == 0) {
+        path[length] = 0;
+        if (stat(path, &present) == 0 && present.st_dev == opened.st_dev && present.st_ino == opened.st_ino)
+            return 1;
+    }
     errno = ERROR_DEVICE_NOT_CONNECTED;
     return 0;
 }
 
-/* True when the device that the handle names is plugged in. */
+/* True when the device that the handle opened is plugged in. */
 static inline int attached(int handle)
 {
     char path[4096];

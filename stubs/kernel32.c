@@ -2,44 +2,41 @@
  * devices.h. A write stores the Output report in the device's file, which so holds the last report
  * that the device received. */
 #include <fcntl.h>
-#include <unistd.h>
 #include "devices.h"
 
+#define GENERIC_WRITE 0x40000000
+
+/* The handle is the descriptor of the device's file, open for writing with GENERIC_WRITE. */
 int CreateFile(const char *fileName, int desiredAccess, int shareMode, void *securityAttributes,
                int creationDisposition, int flagsAndAttributes, int templateFile)
 {
-    if (fileName == NULL || access(fileName, F_OK) != 0) {
-        errno = ERROR_FILE_NOT_FOUND;
-        return -1;
-    }
-    errno = 0;
-    return device_handle(fileName);
+    int handle = fileName == NULL ? -1 : open(fileName, (desiredAccess & GENERIC_WRITE ? O_RDWR : O_RDONLY) | O_CLOEXEC);
+
+    errno = handle == -1 ? ERROR_FILE_NOT_FOUND : 0;
+    return handle;
 }
 
 BOOL CloseHandle(int handle)
 {
-    errno = handle == 0 || handle == -1 ? ERROR_INVALID_PARAMETER : 0;
+    errno = handle > 0 && close(handle) == 0 ? 0 : ERROR_INVALID_HANDLE;
     return errno == 0;
 }
 
 BOOL WriteFile(int handle, const void *buffer, int count, int *written, int overlapped)
 {
     char path[4096];
-    int fd;
-    ssize_t done = -1;
+    ssize_t done;
 
     *written = 0;
-    if (handle_path(handle, path, sizeof path) && (fd = open(path, O_WRONLY)) >= 0) {
-        /* Written over the last report, then cut to its length: the file is never empty between. */
-        done = pwrite(fd, buffer, count, 0);
-        if (done >= 0)
-            ftruncate(fd, done);
-        close(fd);
-    }
+    if (!handle_path(handle, path, sizeof path))
+        return 0;
+    /* Written over the last report, then cut to its length: the file is never empty between. */
+    done = pwrite(handle, buffer, count, 0);
     if (done != count) {
-        errno = ERROR_DEVICE_NOT_CONNECTED;
+        errno = ERROR_ACCESS_DENIED;
         return 0;
     }
+    ftruncate(handle, done);
     *written = count;
     errno = 0;
     return 1;

@@ -54,6 +54,13 @@ Public Class ControllerTests
         Assert.True(Pump(Function() Form.Label10.Text = "Connected"))
         AssertStatus("Connected", Form.Label6)
         Assert.All(others, Sub(other) Assert.Empty(File.ReadAllBytes(other)))
+
+        ' Each tick searches again; the handles and the registration of the last search are let go.
+        Dim ticks = 0
+        AddHandler Form.Timer1.Tick, Sub() ticks += 1
+        Dim openBefore = OpenHandles()
+        Assert.True(Pump(Function() ticks >= 100))
+        Assert.InRange(OpenHandles(), openBefore - 20, openBefore + 20)
     End Sub
 
     <Fact>
@@ -163,6 +170,11 @@ Public Class ControllerTests
             Marshal.FreeHGlobal(broadcast)
         End Try
     End Sub
+
+    ' The stand-in's handles and registrations are the process's open file descriptors.
+    Private Function OpenHandles() As Integer
+        Return Directory.GetFileSystemEntries("/proc/self/fd").Length
+    End Function
 
     Private Function FormField(name As String) As FieldInfo
         Return GetType(frmMain).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance)
