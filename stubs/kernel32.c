@@ -24,11 +24,10 @@ BOOL CloseHandle(int handle)
 
 BOOL WriteFile(int handle, const void *buffer, int count, int *written, int overlapped)
 {
-    char path[4096];
     ssize_t done;
 
     *written = 0;
-    if (!handle_path(handle, path, sizeof path))
+    if (!attached(handle))
         return 0;
     /* Written over the last report, then cut to its length: the file is never empty between. */
     done = pwrite(handle, buffer, count, 0);
