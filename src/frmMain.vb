@@ -453,7 +453,6 @@ Friend Class frmMain
 	' *********************************************************************************
 	'   Discontinues reading and writing to the device to free resources and memory.
 	' *********************************************************************************
-	'VB6 GUI EVENT HANDLER
 	Private Sub frmMain_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
 
 		Try
@@ -473,7 +472,6 @@ Friend Class frmMain
 	' *********************************************************************************
 	'   Fills the Scroll bars with their default values and starts the timer.
 	' *********************************************************************************
-	'VB6 GUI EVENT HANDLER 
 	Private Sub frmMain_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
 		Try
